@@ -692,11 +692,11 @@ Partial Public Class Form1
         cnt2 = 0
         cnt3 = 0
 
-        Enabled_False()
-
         If DialogString = "" Or Not IsNumeric(DialogString) Then
             Exit Sub
         End If
+
+        Enabled_False()
 
         TextBox1.Text = ""
         TextBox1.Text = TextBox1.Text + vbCrLf + "注目処理中"
