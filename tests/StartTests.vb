@@ -1,0 +1,25 @@
+Imports System.IO
+
+Public Class StartTests
+    <Fact>
+    Public Sub Job1_FirstStartWritesDefaults_SavedAccountShowsItsID()
+        File.Delete(ConfigFile)
+        Dim f = Start()
+        Assert.True(f.Visible)
+        Assert.True(File.Exists(ConfigFile))
+        For Each b In {f.Button12, f.Button13, f.Button14}
+            Assert.Equal("設定なし", b.Text)
+            Assert.False(b.Enabled)
+        Next
+        Assert.Equal({"ｵｰｸｼｮﾝID", "ﾍﾟｰｼﾞ", "商品タイトル", "時間", "ｳｫｯﾁ", "入札"}, f.DataGridView1.Columns.Cast(Of DataGridViewColumn).Skip(2).Select(Function(c) c.HeaderText))
+        Assert.Equal({"なし", "時間", "日"}, f.ComboBox1.Items.Cast(Of String))
+        f.Dispose()
+
+        SaveAccounts("seller_a", "pass1", "", "", "", "")
+        f = Start()
+        Assert.Equal("seller_a", f.Button12.Text)
+        Assert.True(f.Button12.Enabled)
+        Assert.Equal("pass1", f.SettingPW)
+        Assert.Equal("設定なし", f.Button13.Text)
+    End Sub
+End Class
