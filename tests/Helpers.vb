@@ -36,7 +36,7 @@ Public Module Helpers
     End Sub
 
     ' n running auctions of a seller, IDs from first on, end times in minutes from now.
-    Public Function Auctions(seller As String, first As Integer, n As Integer, Optional minutes As Integer = 4320) As String()
+    Public Function Auctions(seller As String, first As Integer, n As Integer, Optional minutes As Integer = 4330) As String()
         Return Enumerable.Range(first, n).Select(Function(i) $"{seller}|x{i}|page3|品物{i}|+{minutes}|{i Mod 5}|{i Mod 3}|0|0|0").ToArray
     End Function
 
