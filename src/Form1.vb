@@ -89,6 +89,7 @@ Partial Public Class Form1
             CheckBox20.Visible = True
         End If
 
+        DataGridView1.AllowUserToAddRows = False
         DataGridView1.Rows.RemoveAt(0)
 
 
@@ -553,7 +554,7 @@ Partial Public Class Form1
             dv.RowFilter = dv.RowFilter + " And Column8 <> '-'"
         End If
 
-        Label4.Text = "表示商品数： " + (DataGridView1.RowCount - 1).ToString + "商品"
+        Label4.Text = "表示商品数： " + DataGridView1.RowCount.ToString + "商品"
 
     End Sub
 
@@ -990,7 +991,6 @@ Partial Public Class Form1
         For Each row As DataGridViewRow In Me.DataGridView1.Rows
             row.Cells(0).Value = True
         Next
-        DataGridView1.Rows.Item(DataGridView1.RowCount - 1).Cells(0).Value = False
         Dim cnt As Integer = 0
         Dim n As Integer
 
