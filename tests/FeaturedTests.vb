@@ -59,4 +59,21 @@ Public Class FeaturedTests
         Assert.Equal("1", Auction("x1")(Site.Hot))
         Assert.Equal("0", Auction("x3")(Site.Hot))
     End Sub
+
+    <Fact>
+    Public Sub Job12_TheWindowRefusesToCloseWhileAJobRuns()
+        Dim f = Listed()
+        Dim openWhileWorking As Boolean
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               t.Dispose()
+                               f.Close()
+                               openWhileWorking = Not f.IsDisposed And Not f.Close_flug
+                           End Sub
+        t.Start()
+        Feature(f, "20")
+        Assert.True(openWhileWorking)
+        f.Close()
+        Assert.True(f.IsDisposed)
+    End Sub
 End Class
