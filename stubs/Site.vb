@@ -32,7 +32,7 @@ Public Class Site
     End Function
 
     Private Shared Sub Save(list As List(Of String()))
-        File.WriteAllLines(DataFile(), list.ConvertAll(Function(a) String.Join(vbTab, a)), Encoding.UTF8)
+        File.WriteAllLines(DataFile(), list.ConvertAll(Function(a) String.Join(vbTab, a)), New UTF8Encoding(False))
     End Sub
 
     Private Shared Function Running(a As String()) As Boolean
