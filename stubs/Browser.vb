@@ -1,7 +1,8 @@
 ' STAND-IN for Internet Explorer (a host program that can't be had here): not the real browser.
 ' CreateObject("InternetExplorer.application") finds this class by its ProgId in the program's folder.
 ' It holds only the members that DaldeDex calls. Pages come from the site stand-in (Site.vb) in
-' this same process, at once, so ReadyState is always 4 and Busy always False: nothing reaches the network.
+' this same process, at once, so ReadyState is 4 as soon as Navigate returns and Busy is always False:
+' nothing reaches the network.
 Imports System.Runtime.InteropServices
 Imports System.Text.RegularExpressions
 
