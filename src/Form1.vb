@@ -1568,13 +1568,13 @@ Partial Public Class Form1
         ''' </summary>
         Public Shared Sub LoadFromXmlFile()
             Dim settingPath As String = GetSettingPath()
-            Dim fs As New IO.FileStream( _
+            Using fs As New IO.FileStream( _
                 settingPath, IO.FileMode.Open, IO.FileAccess.Read)
-            Dim xs As New Xml.Serialization.XmlSerializer( _
-                GetType(Settings))
-            Dim obj As Object = xs.Deserialize(fs)
-            fs.Close()
-            Instance = DirectCast(obj, Settings)
+                Dim xs As New Xml.Serialization.XmlSerializer( _
+                    GetType(Settings))
+                Dim obj As Object = xs.Deserialize(fs)
+                Instance = DirectCast(obj, Settings)
+            End Using
         End Sub
 
         ''' <summary>
@@ -1595,13 +1595,13 @@ Partial Public Class Form1
         ''' </summary>
         Public Shared Sub LoadFromBinaryFile()
             Dim settingPath As String = GetSettingPath()
-            Dim fs As New IO.FileStream( _
+            Using fs As New IO.FileStream( _
                 settingPath, IO.FileMode.Open, IO.FileAccess.Read)
-            Dim bf As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
-            bf.Binder = New SettingsBinder
-            Dim obj As Object = bf.Deserialize(fs)
-            fs.Close()
-            Instance = DirectCast(obj, Settings)
+                Dim bf As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                bf.Binder = New SettingsBinder
+                Dim obj As Object = bf.Deserialize(fs)
+                Instance = DirectCast(obj, Settings)
+            End Using
         End Sub
 
         ''' <summary>

@@ -48,6 +48,9 @@ Public Class SettingsTests
         Form1.Settings.Instance = New Form1.Settings
         Form1.Settings.LoadFromXmlFile()
         Assert.Equal({"出品者", secret, "3"}, {Form1.Settings.Instance.ID, Form1.Settings.Instance.PW, Form1.Settings.Instance.SinWait1})
+        File.WriteAllText(ConfigFile, "not a settings file")
+        Assert.ThrowsAny(Of InvalidOperationException)(Sub() Form1.Settings.LoadFromXmlFile())
+        Form1.Settings.SaveToXmlFile()
         Form1.Settings.Instance = New Form1.Settings
         Form1.Settings.LoadFromRegistry()
         Assert.Equal({"出品者", secret, "3"}, {Form1.Settings.Instance.ID, Form1.Settings.Instance.PW, Form1.Settings.Instance.SinWait1})

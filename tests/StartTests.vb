@@ -21,5 +21,12 @@ Public Class StartTests
         Assert.True(f.Button12.Enabled)
         Assert.Equal("pass1", f.SettingPW)
         Assert.Equal("設定なし", f.Button13.Text)
+        f.Dispose()
+
+        ' A file that isn't a settings file is closed after the failed read, and the defaults are written over it.
+        File.WriteAllText(ConfigFile, "not a settings file")
+        f = Start()
+        Assert.Equal("設定なし", f.Button12.Text)
+        Form1.Settings.LoadFromBinaryFile()
     End Sub
 End Class
