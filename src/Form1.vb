@@ -835,8 +835,8 @@ Partial Public Class Form1
             Dim smtp As System.Net.Mail.SmtpClient = New SmtpClient
 
             smtp.Host = "smtp.mail.example"
-            smtp.Credentials = New System.Net.NetworkCredential("YOUR_SMTP_USER", "YOUR_SMTP_PASSWORD")
-            smtp.EnableSsl = False
+            smtp.Credentials = New System.Net.NetworkCredential(System.Configuration.ConfigurationManager.AppSettings("SmtpUser"), System.Configuration.ConfigurationManager.AppSettings("SmtpPassword"))
+            smtp.EnableSsl = True
             smtp.Port = 587
 
             smtp.Send(from, toAddress, subject, body)
