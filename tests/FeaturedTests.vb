@@ -1,4 +1,4 @@
-' Job 9: 注目 through the Dialog window and Chumoku, against the site stand-in's featured pages.
+' 注目 through the Dialog window and Chumoku, against the site stand-in's featured pages.
 Public Class FeaturedTests
     Private Function Listed() As Form1
         SiteData(Auctions("seller_a", 1, 3))
@@ -21,7 +21,7 @@ Public Class FeaturedTests
     End Sub
 
     <Fact>
-    Public Sub Job9_AValidAmountIsStoredOnTheCheckedAuctions()
+    Public Sub AValidAmountIsStoredOnTheCheckedAuctions()
         Dim f = Listed()
         Feature(f, "20")
         Assert.EndsWith("金額エラー数 0 商品 / 2 処理商品中　", f.TextBox1.Text)
@@ -31,7 +31,7 @@ Public Class FeaturedTests
     End Sub
 
     <Fact>
-    Public Sub Job9_AnAmountBelowTheMinimumCountsAsError_AnEmptyOneSendsNothing_CancelDoesNothing()
+    Public Sub AnAmountBelowTheMinimumCountsAsError_AnEmptyOneSendsNothing_CancelDoesNothing()
         Dim f = Listed()
         Feature(f, "5")
         Assert.EndsWith("金額エラー数 2 商品 / 2 処理商品中　", f.TextBox1.Text)
@@ -49,7 +49,7 @@ Public Class FeaturedTests
     End Sub
 
     <Fact>
-    Public Sub Job9_Variant_EachAuctionIsAlsoEnteredAsHot()
+    Public Sub EachAuctionIsAlsoEnteredAsHot()
         Dim f = Listed()
         f.SolnoriaMode = True
         f.CheckBox20.Checked = True
@@ -61,7 +61,7 @@ Public Class FeaturedTests
     End Sub
 
     <Fact>
-    Public Sub Job12_TheWindowRefusesToCloseWhileAJobRuns()
+    Public Sub TheWindowRefusesToCloseWhileAJobRuns()
         Dim f = Listed()
         Dim openWhileWorking As Boolean
         Dim t As New Timer With {.Interval = 200}

@@ -1,4 +1,4 @@
-' Jobs 5, 6, 7 on the grid under Mono: show all, search, checking and counting.
+' The grid under Mono: show all, search, checking and counting.
 Public Class GridTests
     Private Function Listed() As Form1
         SiteData("seller_a|x1|page3|赤いマフラー|+300|0|2|0|0|0", "seller_a|x2|page3|青い赤|+4330|0|0|0|0|0", "seller_a|x3|page3|赤い靴|+4330|0|1|0|0|0", "seller_a|x4|page3|白い傘|+45|0|0|0|0|0")
@@ -24,7 +24,7 @@ Public Class GridTests
     End Function
 
     <Fact>
-    Public Sub Job5_ShowAllShowsEveryRow()
+    Public Sub ShowAllShowsEveryRow()
         Dim f = Listed()
         Search(f, "赤", "なし")
         f.Button2.PerformClick()
@@ -32,7 +32,7 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub Job6_SearchByTitleTimeUnitAndBids()
+    Public Sub SearchByTitleTimeUnitAndBids()
         Dim f = Listed()
         Assert.Equal({"x1", "x3"}, Search(f, "赤", "なし", f.RadioButton1))
         Assert.Equal({"x1", "x2", "x3"}, Search(f, "赤", "なし", f.RadioButton2))
@@ -48,7 +48,7 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub Job6_ASearchWithNoHitsThenAnotherSearchAndShowAll()
+    Public Sub ASearchWithNoHitsThenAnotherSearchAndShowAll()
         Dim f = Listed()
         Assert.Empty(Search(f, "緑", "時間"))
         Assert.Equal({"x1", "x3"}, Search(f, "赤", "なし"))
@@ -58,7 +58,7 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub Job7_CheckAllUncheckAllCheckSelectedAndAClickInTheCheckColumn()
+    Public Sub CheckAllUncheckAllCheckSelectedAndAClickInTheCheckColumn()
         Dim f = Listed()
         f.Button6.PerformClick()
         Assert.Equal("チェック商品数： 4商品", f.Label5.Text)

@@ -1,4 +1,4 @@
-' Jobs 10 and 11: the Saisyuppin and Syuppin windows, from 再出品 and 新規出品 and back.
+' The Saisyuppin and Syuppin windows, from 再出品 and 新規出品 and back.
 Public Class ListingTests
     Private Function Opened() As Form1
         SiteData(Auctions("seller_a", 1, 2).Concat({"seller_a|x7|page2|古い時計|2026-11-01 12:00:00|4|0|0|0|1", "seller_a|x8|page1|古いカメラ|+4330|0|0|0|0|1", "seller_b|x9|page3|他人の品|2026-11-01 12:00:00|0|0|0|0|1"}).ToArray)
@@ -28,7 +28,7 @@ Public Class ListingTests
     End Sub
 
     <Fact>
-    Public Sub Job10_EndedAuctionsAreRelisted_AnIDThatIsNotOneFailsAlone()
+    Public Sub EndedAuctionsAreRelisted_AnIDThatIsNotOneFailsAlone()
         Dim f = Opened()
         Work(f, f.Button9, f.Saisyuppin, "x7" & vbCrLf & "x9" & vbCrLf & "x8", "終了　再出品 2 商品 / エラー 1 商品")
         f.Saisyuppin.Button2.PerformClick()
@@ -40,7 +40,7 @@ Public Class ListingTests
     End Sub
 
     <Fact>
-    Public Sub Job11_NewAuctionsAreListed_ARefusedLineFailsAlone()
+    Public Sub NewAuctionsAreListed_ARefusedLineFailsAlone()
         Dim f = Opened()
         Work(f, f.Button10, f.Syuppin, "新しい本" & vbTab & "500" & vbTab & "3" & vbCrLf & "値段違い" & vbTab & "1.5" & vbTab & "3" & vbCrLf & "傘" & vbTab & "100" & vbTab & "7", "終了　出品 2 商品 / エラー 1 商品")
         f.Syuppin.Close()

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
 
-' Jobs 2, 13 and 14: the settings window, the settings file and registry, the crypto, POP before SMTP.
+' The settings window, the settings file and registry, the crypto, POP before SMTP.
 Public Class SettingsTests
     Private Function OpenSettings(f As Form1) As StDialog
         f.Button11.PerformClick()
@@ -10,7 +10,7 @@ Public Class SettingsTests
     End Function
 
     <Fact>
-    Public Sub Job2_SavedSettingsReachTheButtonsAndTheNextStart_CancelKeepsThem()
+    Public Sub SavedSettingsReachTheButtonsAndTheNextStart_CancelKeepsThem()
         File.Delete(ConfigFile)
         Dim f = Start()
         Dim d = OpenSettings(f)
@@ -35,7 +35,7 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
-    Public Sub Job14_SettingsRoundTripThroughXmlAndRegistry_CryptoDecryptsWhatItEncrypted()
+    Public Sub SettingsRoundTripThroughXmlAndRegistry_CryptoDecryptsWhatItEncrypted()
         Dim c As New Form1.CrypticClass
         Dim secret = c.Encrypt("日本語のパスワード")
         Assert.NotEqual("日本語のパスワード", secret)
@@ -78,7 +78,7 @@ Public Class SettingsTests
     End Function
 
     <Fact>
-    Public Sub Job13_PopBeforeSmtp_PassesOnOK_ThrowsOnARefusedPassword()
+    Public Sub PopBeforeSmtp_PassesOnOK_ThrowsOnARefusedPassword()
         Dim f As New Form1
         f.PopBeforeSmtp("localhost", Peer("+OK"), "user", "pass")
         Dim ex = Assert.ThrowsAny(Of Exception)(Sub() f.PopBeforeSmtp("localhost", Peer("-ERR"), "user", "wrong"))

@@ -2,7 +2,7 @@ Imports System.IO
 
 Public Class StartTests
     <Fact>
-    Public Sub Job1_FirstStartWritesDefaults_SavedAccountShowsItsID()
+    Public Sub FirstStartWritesDefaults_SavedAccountShowsItsID()
         File.Delete(ConfigFile)
         Dim f = Start()
         Assert.True(f.Visible)

@@ -1,5 +1,5 @@
-' Jobs 3, 4 and 8 through the stand-ins: sign-in, reading the running auctions, ending early.
-Public Class SiteJobsTests
+' Through the stand-ins: sign-in, reading the running auctions, ending early.
+Public Class SiteTests
     Private Function Signed(Optional seller As String = "seller_a") As Form1
         SiteData(Auctions("seller_a", 1, 55).Concat(Auctions("seller_b", 101, 3, 300)).ToArray)
         SaveAccounts("seller_a", "p1", "seller_b", "p2", "seller_c", "p3")
@@ -13,7 +13,7 @@ Public Class SiteJobsTests
     End Function
 
     <Fact>
-    Public Sub Job3_EachLoginButtonSignsInItsAccount()
+    Public Sub EachLoginButtonSignsInItsAccount()
         Dim f = Signed("")
         f.NinshoMode = False
         For Each pair In {(f.Button12, "seller_a"), (f.Button14, "seller_c"), (f.Button13, "seller_b")}
@@ -27,7 +27,7 @@ Public Class SiteJobsTests
     End Sub
 
     <Fact>
-    Public Sub Job4_AsShipped_TheLicenceServerRefusesAndNoListIsRead()
+    Public Sub AsShipped_TheLicenceServerRefusesAndNoListIsRead()
         Dim f = Signed()
         f.Button1.PerformClick()
         Assert.Contains("認証できませんでした", f.TextBox1.Text)
@@ -36,7 +36,7 @@ Public Class SiteJobsTests
     End Sub
 
     <Fact>
-    Public Sub Job4_BehindTheCheck_AllPagesFillTheGrid()
+    Public Sub BehindTheCheck_AllPagesFillTheGrid()
         Dim f = Signed()
         f.NinshoMode = False
         f.Button1.PerformClick()
@@ -54,7 +54,7 @@ Public Class SiteJobsTests
     End Sub
 
     <Fact>
-    Public Sub Job4_SignedOut_TheErrorPathRuns()
+    Public Sub SignedOut_TheErrorPathRuns()
         Dim f = Signed("")
         f.NinshoMode = False
         Answer("OK")
@@ -65,7 +65,7 @@ Public Class SiteJobsTests
     End Sub
 
     <Fact>
-    Public Sub Job8_TwoYesAnswersEndTheCheckedAuctions_ANoEndsNothing()
+    Public Sub TwoYesAnswersEndTheCheckedAuctions_ANoEndsNothing()
         Dim f = Signed()
         f.NinshoMode = False
         f.Button1.PerformClick()
