@@ -1815,8 +1815,8 @@ Partial Public Class Form1
             'Base64で文字列からバイト配列に戻す
             Dim byteValue() As Byte = Convert.FromBase64String(str)
             Using ms As New IO.MemoryStream(byteValue)
-                Dim desko As ICryptoTransform = aes.CreateDecryptor()
-                Using cs As New CryptoStream(ms, desko, CryptoStreamMode.Read)
+                Dim dec As ICryptoTransform = aes.CreateDecryptor()
+                Using cs As New CryptoStream(ms, dec, CryptoStreamMode.Read)
                     Using sr As New IO.StreamReader(cs, Encoding.UTF8)
                         Dim original As String = sr.ReadToEnd()
                         Return original
