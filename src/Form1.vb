@@ -182,7 +182,7 @@ Partial Public Class Form1
 
         Dim soeji As String
 
-        Dim myurl, myurlbody As String
+        Dim tagPattern, myurlbody As String
         Dim n As Integer
         Dim Col_no As Integer
         Dim x1, x2, x3 As Integer
@@ -218,7 +218,7 @@ Partial Public Class Form1
 
             TextBox1.Text = TextBox1.Text + "・認証処理終了" + vbCrLf
 
-            myurl = "<.*?>"
+            tagPattern = "<.*?>"
             myurlbody = ie.Document.Body.InnerHtml
 
             l = InStr(1, myurlbody, "<SCRIPT")
@@ -227,7 +227,7 @@ Partial Public Class Form1
             End If
 
 
-            TextBox1.Text = TextBox1.Text & Regex.Replace(myurlbody.Replace("<br>", vbCrLf), myurl, String.Empty) & vbCrLf
+            TextBox1.Text = TextBox1.Text & Regex.Replace(myurlbody.Replace("<br>", vbCrLf), tagPattern, String.Empty) & vbCrLf
 
 
             If InStr(1, ie.Document.Body.InnerHtml, "認証（有料版）") > 0 Then
@@ -517,7 +517,7 @@ Partial Public Class Form1
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim str As String
-        Dim cona As String
+        Dim timeUnit As String
         Dim dv As DataView
 
         If TextBox2.Text = "" Then
@@ -525,7 +525,7 @@ Partial Public Class Form1
         Else
             str = TextBox2.Text.Replace("'", "''")
         End If
-        cona = ComboBox1.Text.Replace("'", "''")
+        timeUnit = ComboBox1.Text.Replace("'", "''")
 
 
         dv = dt.DefaultView
@@ -540,11 +540,11 @@ Partial Public Class Form1
             End If
         Else
             If RadioButton1.Checked = True Then
-                dv.RowFilter = "Column4 LIKE '" + str + "*'" + " And Column5 LIKE '*" + cona + "*'"
+                dv.RowFilter = "Column4 LIKE '" + str + "*'" + " And Column5 LIKE '*" + timeUnit + "*'"
             ElseIf RadioButton2.Checked = True Then
-                dv.RowFilter = "Column4 LIKE '*" + str + "*'" + " And Column5 LIKE '*" + cona + "*'"
+                dv.RowFilter = "Column4 LIKE '*" + str + "*'" + " And Column5 LIKE '*" + timeUnit + "*'"
             Else
-                dv.RowFilter = "Column4 LIKE '*" + str + "'" + " And Column5 LIKE '*" + cona + "*'"
+                dv.RowFilter = "Column4 LIKE '*" + str + "'" + " And Column5 LIKE '*" + timeUnit + "*'"
             End If
 
         End If
