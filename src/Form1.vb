@@ -491,7 +491,7 @@ Partial Public Class Form1
 
             Close_flug = True
             dt.Rows.Clear()
-            Dim result As DialogResult = MessageBox.Show("ID・PWは正しいでしょうか？", "エラーが発生しました", MessageBoxButtons.OK, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
+            MessageBox.Show("ID・PWは正しいでしょうか？", "エラーが発生しました", MessageBoxButtons.OK, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
         End Try
 
     End Sub
@@ -1255,7 +1255,7 @@ Partial Public Class Form1
 
             Close_flug = True
             dt.Rows.Clear()
-            Dim result As DialogResult = MessageBox.Show("ID・PWは正しいでしょうか？", "エラーが発生しました", MessageBoxButtons.OK, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
+            MessageBox.Show("ID・PWは正しいでしょうか？", "エラーが発生しました", MessageBoxButtons.OK, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
         End Try
 
 
@@ -1328,7 +1328,7 @@ Partial Public Class Form1
 
             Close_flug = True
             dt.Rows.Clear()
-            Dim result As DialogResult = MessageBox.Show("ID・PWは正しいでしょうか？", "エラーが発生しました", MessageBoxButtons.OK, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
+            MessageBox.Show("ID・PWは正しいでしょうか？", "エラーが発生しました", MessageBoxButtons.OK, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
         End Try
 
     End Sub
@@ -1400,7 +1400,7 @@ Partial Public Class Form1
 
             Close_flug = True
             dt.Rows.Clear()
-            Dim result As DialogResult = MessageBox.Show("ID・PWは正しいでしょうか？", "エラーが発生しました", MessageBoxButtons.OK, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
+            MessageBox.Show("ID・PWは正しいでしょうか？", "エラーが発生しました", MessageBoxButtons.OK, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
         End Try
 
     End Sub
@@ -1572,8 +1572,7 @@ Partial Public Class Form1
                 settingPath, IO.FileMode.Open, IO.FileAccess.Read)
                 Dim xs As New Xml.Serialization.XmlSerializer( _
                     GetType(Settings))
-                Dim obj As Object = xs.Deserialize(fs)
-                Instance = DirectCast(obj, Settings)
+                Instance = DirectCast(xs.Deserialize(fs), Settings)
             End Using
         End Sub
 
@@ -1599,8 +1598,7 @@ Partial Public Class Form1
                 settingPath, IO.FileMode.Open, IO.FileAccess.Read)
                 Dim bf As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
                 bf.Binder = New SettingsBinder
-                Dim obj As Object = bf.Deserialize(fs)
-                Instance = DirectCast(obj, Settings)
+                Instance = DirectCast(bf.Deserialize(fs), Settings)
             End Using
         End Sub
 
@@ -1818,8 +1816,7 @@ Partial Public Class Form1
                 Dim dec As ICryptoTransform = aes.CreateDecryptor()
                 Using cs As New CryptoStream(ms, dec, CryptoStreamMode.Read)
                     Using sr As New IO.StreamReader(cs, Encoding.UTF8)
-                        Dim original As String = sr.ReadToEnd()
-                        Return original
+                        Return sr.ReadToEnd()
                     End Using
                 End Using
             End Using
